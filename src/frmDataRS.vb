@@ -1,0 +1,249 @@
+Public Class frmDataRS
+    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+
+    Dim myDataSet As DataSet = New DataSet()
+    Dim adapterSMSRS As New OleDb.OleDbDataAdapter
+
+    'String to hold the path to the Database.mdb database
+    Dim strAppPath As String = System.IO.Directory.GetCurrentDirectory
+    'String to hold our connection string
+    Dim strConn As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strAppPath & "\Database.mdb;Mode=ReadWrite"
+
+    'OleDB Connection object
+    Dim sqlConn As New OleDb.OleDbConnection(strConn)
+
+    Private Sub frmDataRS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        'Open the database connection
+        sqlConn.Open()
+
+        'Use a new DataAdapater for every new table
+        adapterSMSRS = New OleDb.OleDbDataAdapter
+        'Give the table a descriptive name
+        adapterSMSRS.TableMappings.Add("Table", "Send/Recieve")
+        Dim sqlComm As New OleDb.OleDbCommand("SELECT SMSRecieve,SMSSend FROM tblSMSRS", sqlConn)
+        sqlComm.CommandType = CommandType.Text
+        'Define the select command
+        adapterSMSRS.SelectCommand = sqlComm
+
+        'Fill the dataset AFTER the select command has been set
+        adapterSMSRS.Fill(myDataSet)
+
+        'For each table we pull back we need to call a function to load a 
+        'listview because the DataGrid is a total pain in the ass.
+
+        PopulateLvwSMSRS()
+    End Sub
+    Private Sub PopulateLvwSMSRS()
+
+        Dim lvwSubItem31, lvwSubItem32, lvwSubItem33 As ListViewItem.ListViewSubItem
+        Dim lvwItem As ListViewItem
+
+        ' The row number shown is 1-based, so row 0 shows "1".
+        For intCount As Integer = 0 To myDataSet.Tables(0).Rows.Count - 1
+
+            ' The item text stays blank, so SubItems(0) is that blank text, SubItems(1) the row
+            ' number, SubItems(2) the receive text and SubItems(3) the send text.
+            lvwItem = lvwSMSRS.Items.Add("")
+
+            lvwSubItem31 = lvwItem.SubItems.Add(CStr((intCount + 1)))
+            lvwSubItem31 = Nothing
+            lvwSubItem32 = lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(intCount).Item(0).ToString)
+            lvwSubItem32 = Nothing
+            lvwSubItem33 = lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(intCount).Item(1).ToString)
+            lvwSubItem33 = Nothing
+            lvwItem = Nothing
+
+        Next
+
+    End Sub
+
+    Private Sub lvwSMSRS_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwSMSRS.SelectedIndexChanged
+
+        Dim lvwLoopCounter As Integer
+
+        ' This event also fires when the selection is cleared, and SelectedItems(0) then throws.
+        ' Errors are ignored so that case does not stop the form.
+        On Error Resume Next
+
+        lvwLoopCounter = lvwSMSRS.SelectedItems(0).Index
+
+        ' Indexes 2 and 3 match the column layout built in PopulateLvwSMSRS.
+        txtRecieve.Text = lvwSMSRS.Items(lvwLoopCounter).SubItems(2).Text
+        txtSend.Text = lvwSMSRS.Items(lvwLoopCounter).SubItems(3).Text
+    End Sub
+
+    Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
+        'Refresh the data
+        RefreshData()
+    End Sub
+
+    Private Sub RefreshData()
+
+        lvwSMSRS.Items.Clear()
+        txtRecieve.Text = ""
+        txtSend.Text = ""
+
+        ' Without Clear, Fill would append the rows again, because the query returns no key.
+        myDataSet.Clear()
+        adapterSMSRS.Fill(myDataSet)
+        PopulateLvwSMSRS()
+
+    End Sub
+
+    Private Sub AddData()
+
+        Dim varAdd As MsgBoxResult
+        Dim SqlComm As OleDb.OleDbCommand
+        Dim intCount As Integer
+        Dim drowAdd As DataRow
+
+        Dim lvwSubItem41, lvwSubItem42, lvwSubItem43 As ListViewItem.ListViewSubItem
+        Dim lvwItem As ListViewItem
+
+        ' 36 is YesNo (4) plus Question (32).
+        varAdd = MsgBox("Are You sure You want to ADD:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 36, "SMS Add")
+        If varAdd <> MsgBoxResult.Yes Then : Exit Sub : End If
+
+        drowAdd = myDataSet.Tables(0).NewRow()
+
+        drowAdd("SMSRecieve") = txtRecieve.Text
+        drowAdd("SMSSend") = txtSend.Text
+        myDataSet.Tables(0).Rows.Add(drowAdd)
+
+        ' The count is taken after the row is added, so a fifth row shows 5, matching intCount +
+        ' 1.
+        intCount = myDataSet.Tables(0).Rows.Count
+
+        lvwItem = lvwSMSRS.Items.Add("")
+        lvwSubItem41 = lvwItem.SubItems.Add(CStr(intCount))
+        lvwSubItem41 = Nothing
+        lvwSubItem42 = lvwItem.SubItems.Add(txtRecieve.Text)
+        lvwSubItem42 = Nothing
+        lvwSubItem43 = lvwItem.SubItems.Add(txtSend.Text)
+        lvwSubItem43 = Nothing
+        lvwItem = Nothing
+
+        ' OLE DB parameters are positional, so they must be added in the same order as the ?
+        ' marks.
+        SqlComm = New OleDb.OleDbCommand("INSERT INTO tblSMSRS (SMSRecieve,SMSSend) VALUES (?,?)", sqlConn)
+        SqlComm.Parameters.AddWithValue("?", txtRecieve.Text)
+        SqlComm.Parameters.AddWithValue("?", txtSend.Text)
+        SqlComm.CommandType = CommandType.Text
+        adapterSMSRS.InsertCommand = SqlComm
+        adapterSMSRS.Update(myDataSet)
+
+    End Sub
+
+    Private Sub DeleteData()
+
+        Dim varAdd As MsgBoxResult
+        Dim SqlComm As OleDb.OleDbCommand
+        Dim lvwLoopCounter As Integer
+
+        ' 20 is YesNo (4) plus Critical (16).
+        varAdd = MsgBox("Are You sure You want to DELETE:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 20, "SMS Add")
+
+        Select Case varAdd
+            Case MsgBoxResult.Yes
+
+                On Error Resume Next
+
+                lvwLoopCounter = lvwSMSRS.SelectedItems(0).Index
+
+                ' The list index equals the DataSet row index only because the list is filled in
+                ' row order.
+                myDataSet.Tables(0).Rows(lvwLoopCounter).Delete()
+                lvwSMSRS.Items(lvwLoopCounter).SubItems.Clear()
+
+                ' Every stored row with both values is removed, so duplicate pairs all go at once.
+                SqlComm = New OleDb.OleDbCommand("DELETE FROM tblSMSRS  WHERE SMSRecieve = ?" & " AND SMSSend = ?", sqlConn)
+                SqlComm.Parameters.AddWithValue("?", txtRecieve.Text)
+                SqlComm.Parameters.AddWithValue("?", txtSend.Text)
+                SqlComm.CommandType = CommandType.Text
+                adapterSMSRS.DeleteCommand = SqlComm
+                adapterSMSRS.Update(myDataSet)
+
+
+            Case MsgBoxResult.No
+                Exit Sub
+
+        End Select
+
+    End Sub
+
+    Private Sub ChangeData()
+
+        Dim varAdd As MsgBoxResult
+        Dim SqlComm As OleDb.OleDbCommand
+        Dim lvwLoopCounter As Integer
+
+        varAdd = MsgBox("Are You sure You want to CHANGE:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 36, "SMS Add")
+
+        Select Case varAdd
+            Case MsgBoxResult.Yes
+
+                On Error Resume Next
+
+                lvwLoopCounter = lvwSMSRS.SelectedItems(0).Index
+
+                myDataSet.Tables(0).Rows(lvwLoopCounter).Item(0) = txtRecieve.Text
+                myDataSet.Tables(0).Rows(lvwLoopCounter).Item(1) = txtSend.Text
+
+                lvwSMSRS.Items(lvwLoopCounter).SubItems(2).Text = txtRecieve.Text
+                lvwSMSRS.Items(lvwLoopCounter).SubItems(3).Text = txtSend.Text
+
+                ' Rows are matched on SMSRecieve alone, so every row with that text gets the new
+                ' reply.
+                SqlComm = New OleDb.OleDbCommand("UPDATE tblSMSRS  SET SMSSend = ? WHERE SMSRecieve = ?", sqlConn)
+                ' The SET value comes first and the WHERE value second, matching the ? order.
+                SqlComm.Parameters.AddWithValue("?", txtSend.Text)
+                SqlComm.Parameters.AddWithValue("?", txtRecieve.Text)
+                SqlComm.CommandType = CommandType.Text
+                adapterSMSRS.UpdateCommand = SqlComm
+                adapterSMSRS.Update(myDataSet)
+
+            Case MsgBoxResult.No
+                Exit Sub
+
+        End Select
+
+    End Sub
+
+    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+
+        AddData()
+        ' The list is reloaded from the database even when the user answers No.
+        RefreshData()
+
+    End Sub
+
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+
+        DeleteData()
+        RefreshData()
+
+    End Sub
+
+    Private Sub btnChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChange.Click
+
+        ChangeData()
+        RefreshData()
+
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+
+        Me.Close()
+
+    End Sub
+End Class
