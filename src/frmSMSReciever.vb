@@ -98,7 +98,7 @@ EH:
                     nTryCount = nTryCount + 1
                     ' On a connection-status error, jumps back to StartInfo while nTryCount is
                     ' five or below. Any other error is shown at once.
-                    If nTryCount <= 5 Then GoTo StartInfo
+                    If nTryCount <= 5 Then Resume StartInfo
                     MsgBox("Communication error.", MsgBoxStyle.OKOnly, )
                 Case Else
                     MsgBox("Error #" & lError & " in getting phone status.", MsgBoxStyle.OKOnly, )
