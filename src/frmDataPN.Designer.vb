@@ -62,6 +62,7 @@ Partial Class frmDataPN
         '
         'ColumnHeader1
         '
+        Me.ColumnHeader1.Text = ""
         Me.ColumnHeader1.Width = 20
         '
         'ColumnHeader2

@@ -60,6 +60,7 @@ Partial Class frmDataRS
         '
         'ColumnHeader1
         '
+        Me.ColumnHeader1.Text = ""
         Me.ColumnHeader1.Width = 20
         '
         'ColumnHeader2

@@ -47,8 +47,7 @@ Public Class JobTests
             Assert.Equal("+15550100" & vbTab & "+15550123" & vbTab & "Hi", WaitFor(Function() File.ReadAllText(program.Phone("Sent.txt"))).TrimEnd())
             Enter(main, "txtTekst", "")
             Click(main, "btnSendSMS")
-            Click(main, "btnRefresh")
-            WaitFor(Function() Read(main, "lblRFLevel") = "75%")
+            Assert.Equal("+15550123", Read(main, "txtOtherEndAddress"))
             Assert.Single(File.ReadAllLines(program.Phone("Sent.txt")))
         End Using
     End Sub

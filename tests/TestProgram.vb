@@ -107,7 +107,8 @@ Friend Class TestProgram
     End Sub
 
     ''' <summary>
-    ''' Waits for a message box, clicks its button and gives back its text.
+    ''' Waits for a message box, clicks its button and gives back its text, which Mono's message box
+    ''' keeps in its field msgbox_text.
     ''' </summary>
     Public Function Answer(ByVal button As String) As String
         Dim box As Form = WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
