@@ -51,7 +51,8 @@ Friend Class TestProgram
     End Function
 
     ''' <summary>
-    ''' Waits up to ten seconds for a value that is not Nothing or False.
+    ''' Waits up to ten seconds for a value that is not Nothing or False. A control that its window
+    ''' has not added yet is waited for too.
     ''' </summary>
     Public Shared Function WaitFor(Of T)(ByVal value As Func(Of T)) As T
         Dim until As Date = Now.AddSeconds(10)
@@ -59,7 +60,7 @@ Friend Class TestProgram
             Try
                 Dim result As T = value()
                 If result IsNot Nothing AndAlso Not result.Equals(False) Then Return result
-            Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is IOException
+            Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is IOException OrElse TypeOf ex Is IndexOutOfRangeException
             End Try
             Assert.True(Now < until, "Timed out waiting.")
             Threading.Thread.Sleep(100)
@@ -67,7 +68,8 @@ Friend Class TestProgram
     End Function
 
     Public Function Window(Of TForm As Form)() As TForm
-        Return WaitFor(Function() Application.OpenForms.OfType(Of TForm)().FirstOrDefault(Function(f) CBool(f.Invoke(Function() f.Visible))))
+        ' Mono lists a form while it is being built, and Invoke runs on this thread until its handle is made.
+        Return WaitFor(Function() Application.OpenForms.OfType(Of TForm)().FirstOrDefault(Function(f) f.InvokeRequired AndAlso CBool(f.Invoke(Function() f.Visible))))
     End Function
 
     ''' <summary>
