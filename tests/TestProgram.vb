@@ -108,16 +108,23 @@ Friend Class TestProgram
         form.BeginInvoke(Sub() Find(Of Button)(form, name).PerformClick())
     End Sub
 
+    Private ReadOnly Answered As New List(Of Form)
+
     ''' <summary>
     ''' Waits for a message box, clicks its button and gives back its text, which Mono's message box
     ''' keeps in its field msgbox_text.
     ''' </summary>
     Public Function Answer(ByVal button As String) As String
-        Dim box As Form = WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
-        Return CStr(box.Invoke(Function()
-                                   box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
-                                   Return box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
-                               End Function))
+        Return WaitFor(Function()
+                           Dim box As Form = Application.OpenForms.Cast(Of Form)().First(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.InvokeRequired AndAlso Not Answered.Contains(f))
+                           Return CStr(box.Invoke(Function()
+                                                      Dim choice As Button = box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = button)
+                                                      If choice Is Nothing Then Return Nothing
+                                                      Answered.Add(box)
+                                                      choice.PerformClick()
+                                                      Return box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+                                                  End Function))
+                       End Function)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
