@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Starts the program as its users do, frmSMSReciever.Main on a thread of its own, in a new working
-''' directory holding Database.mdb made from the schema and, given a status, the stand-in's Phone folder.
+''' directory holding Database.mdb made from the schema and the stand-in's Phone folder with its status.
 ''' The test works the windows from its own thread and answers each message box as a user would.
 ''' </summary>
 Friend Class TestProgram
@@ -15,10 +15,8 @@ Friend Class TestProgram
     Public Sub New(ByVal status As String, Optional ByVal rows As String = "")
         Directory.CreateDirectory(Folder)
         Execute(Schema & rows)
-        If status IsNot Nothing Then
-            Directory.CreateDirectory(Path.Combine(Folder, "Phone"))
-            File.WriteAllText(Phone("Status.txt"), status)
-        End If
+        Directory.CreateDirectory(Path.Combine(Folder, "Phone"))
+        File.WriteAllText(Phone("Status.txt"), status)
         Directory.SetCurrentDirectory(Folder)
         Main.SetApartmentState(Threading.ApartmentState.STA)
         Main.Start()
