@@ -92,7 +92,8 @@ Namespace Global.SMS3ASuiteLib
             Listener.Stop()
             Try
                 For Each file As String In IO.Directory.GetFiles(inbox).OrderBy(Function(f) f, StringComparer.Ordinal)
-                    Dim used As String() = Phone.SIM().GetFiles().Select(Function(f) f.Name).ToArray()
+                    Dim sim As IO.DirectoryInfo = Phone.SIM()
+                    Dim used As String() = sim.GetFiles().Select(Function(f) f.Name).ToArray()
                     Dim slot As Integer = 1
                     While used.Contains(CStr(slot))
                         slot += 1
@@ -101,7 +102,7 @@ Namespace Global.SMS3ASuiteLib
                     Dim lines As String() = IO.File.ReadAllLines(file)
                     Dim message As New ShortMessage With {.OtherEndAddress = lines(0), _
                         .UserDataText = String.Join(Environment.NewLine, lines.Skip(1))}
-                    IO.File.Move(file, IO.Path.Combine(Phone.SIM().FullName, CStr(slot)))
+                    IO.File.Move(file, IO.Path.Combine(sim.FullName, CStr(slot)))
                     RaiseEvent ShortMsgReceived(SMS_MEMORY_LOCATION.SML_SIM, slot, message)
                 Next
             Finally
