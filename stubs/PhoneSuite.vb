@@ -28,13 +28,18 @@ Namespace Global.SMS3ASuiteLib
     Friend NotInheritable Class Phone
         Friend Shared LastError As NmpAdapterError
 
+        Friend Shared ReadOnly Property Location As String
+            Get
+                Return IO.Path.Combine(IO.Directory.GetCurrentDirectory(), "Phone")
+            End Get
+        End Property
+
         Friend Shared Function Folder(Optional ByVal failure As NmpAdapterError = NmpAdapterError.NAE_NOT_CONNECTED) As String
-            Dim path As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory(), "Phone")
-            If Not IO.Directory.Exists(path) Then
+            If Not IO.Directory.Exists(Location) Then
                 LastError = failure
                 Throw New Runtime.InteropServices.COMException("No phone is attached.")
             End If
-            Return path
+            Return Location
         End Function
 
         Friend Shared Function Status(ByVal name As String) As String
@@ -87,7 +92,7 @@ Namespace Global.SMS3ASuiteLib
         ''' message waits in Inbox.
         ''' </summary>
         Private Sub Listener_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Listener.Tick
-            Dim inbox As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory(), "Phone", "Inbox")
+            Dim inbox As String = IO.Path.Combine(Phone.Location, "Inbox")
             If Not IO.Directory.Exists(inbox) Then Exit Sub
             Listener.Stop()
             Try
