@@ -201,11 +201,13 @@ Public Class frmDataPN
                 lvwSMSPN.Items(I).SubItems(2).Text = txtPhoneNo.Text
                 lvwSMSPN.Items(I).SubItems(3).Text = chkAuthorized.Checked
 
-                ' Parameters are added in SET-then-WHERE order to match the ? positions.
-                strQuery = "UPDATE tblSMSTelNo SET Authorized = ? WHERE TelNo = ?"
+                ' Parameters are added in SET-then-WHERE order to match the ? positions. The row is
+                ' found by the number it was loaded with, so the number itself can be changed too.
+                strQuery = "UPDATE tblSMSTelNo SET TelNo = ?, Authorized = ? WHERE TelNo = ?"
                 Dim cmdUpdate As New OleDb.OleDbCommand(strQuery, sqlConn)
-                cmdUpdate.Parameters.AddWithValue("Authorized", chkAuthorized.Checked)
                 cmdUpdate.Parameters.AddWithValue("TelNo", txtPhoneNo.Text)
+                cmdUpdate.Parameters.AddWithValue("Authorized", chkAuthorized.Checked)
+                cmdUpdate.Parameters.AddWithValue("OldTelNo", myDataSet.Tables(0).Rows(I).Item(0, DataRowVersion.Original))
                 cmdUpdate.CommandType = CommandType.Text
                 adapterSMSRS.UpdateCommand = cmdUpdate
                 adapterSMSRS.Update(myDataSet)

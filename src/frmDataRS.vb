@@ -202,12 +202,13 @@ Public Class frmDataRS
                 lvwSMSRS.Items(lvwLoopCounter).SubItems(2).Text = txtRecieve.Text
                 lvwSMSRS.Items(lvwLoopCounter).SubItems(3).Text = txtSend.Text
 
-                ' Rows are matched on SMSRecieve alone, so every row with that text gets the new
-                ' reply.
-                SqlComm = New OleDb.OleDbCommand("UPDATE tblSMSRS  SET SMSSend = ? WHERE SMSRecieve = ?", sqlConn)
-                ' The SET value comes first and the WHERE value second, matching the ? order.
-                SqlComm.Parameters.AddWithValue("?", txtSend.Text)
+                ' Rows are matched on the SMSRecieve that the selected row was loaded with, so every
+                ' row with that text gets the new pair.
+                SqlComm = New OleDb.OleDbCommand("UPDATE tblSMSRS  SET SMSRecieve = ?, SMSSend = ? WHERE SMSRecieve = ?", sqlConn)
+                ' The SET values come first and the WHERE value last, matching the ? order.
                 SqlComm.Parameters.AddWithValue("?", txtRecieve.Text)
+                SqlComm.Parameters.AddWithValue("?", txtSend.Text)
+                SqlComm.Parameters.AddWithValue("?", myDataSet.Tables(0).Rows(lvwLoopCounter).Item(0, DataRowVersion.Original))
                 SqlComm.CommandType = CommandType.Text
                 adapterSMSRS.UpdateCommand = SqlComm
                 adapterSMSRS.Update(myDataSet)

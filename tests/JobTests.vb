@@ -83,14 +83,15 @@ Public Class JobTests
             Assert.Equal({"Bye|Now", "Hello|World"}, program.Execute("SELECT * FROM tblSMSRS"))
             SelectRow(dialog, "lvwSMSRS", 1)
             Assert.Equal("World", Read(dialog, "txtSend"))
+            Enter(dialog, "txtRecieve", "Hi")
             Enter(dialog, "txtSend", "There")
             Click(dialog, "btnChange")
             program.Answer("Yes")
-            WaitFor(Function() program.Execute("SELECT * FROM tblSMSRS").SequenceEqual({"Bye|Now", "Hello|There"}))
+            WaitFor(Function() program.Execute("SELECT * FROM tblSMSRS").SequenceEqual({"Bye|Now", "Hi|There"}))
             SelectRow(dialog, "lvwSMSRS", 0)
             Click(dialog, "btnDelete")
             program.Answer("Yes")
-            WaitFor(Function() program.Execute("SELECT * FROM tblSMSRS").SequenceEqual({"Hello|There"}))
+            WaitFor(Function() program.Execute("SELECT * FROM tblSMSRS").SequenceEqual({"Hi|There"}))
         End Using
     End Sub
 
@@ -126,14 +127,15 @@ Public Class JobTests
             Assert.Equal({"+15550999|False", "+15550123|True"}, program.Execute("SELECT * FROM tblSMSTelNo"))
             SelectRow(dialog, "lvwSMSPN", 1)
             Assert.True(CBool(dialog.Invoke(Function() Find(Of CheckBox)(dialog, "chkAuthorized").Checked)))
+            Enter(dialog, "txtPhoneNo", "+15550124")
             dialog.Invoke(Sub() Find(Of CheckBox)(dialog, "chkAuthorized").Checked = False)
             Click(dialog, "btnChange")
             program.Answer("Yes")
-            WaitFor(Function() program.Execute("SELECT * FROM tblSMSTelNo").SequenceEqual({"+15550999|False", "+15550123|False"}))
+            WaitFor(Function() program.Execute("SELECT * FROM tblSMSTelNo").SequenceEqual({"+15550999|False", "+15550124|False"}))
             SelectRow(dialog, "lvwSMSPN", 0)
             Click(dialog, "btnDelete")
             program.Answer("Yes")
-            WaitFor(Function() program.Execute("SELECT * FROM tblSMSTelNo").SequenceEqual({"+15550123|False"}))
+            WaitFor(Function() program.Execute("SELECT * FROM tblSMSTelNo").SequenceEqual({"+15550124|False"}))
         End Using
     End Sub
 
