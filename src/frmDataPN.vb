@@ -161,7 +161,7 @@ Public Class frmDataPN
 
         Select Case Response
             Case MsgBoxResult.Yes
-                On Error Resume Next
+                On Error GoTo EH
 
                 I = lvwSMSPN.SelectedItems(0).Index
                 myDataSet.Tables(0).Rows(I).Delete()
@@ -177,6 +177,10 @@ Public Class frmDataPN
             Case MsgBoxResult.No
                 Exit Sub
         End Select
+        Exit Sub
+
+EH:
+        MsgBox("Error in deleting data: " & Err.Description)
 
     End Sub
 
@@ -192,7 +196,7 @@ Public Class frmDataPN
 
         Select Case Response
             Case MsgBoxResult.Yes
-                On Error Resume Next
+                On Error GoTo EH
 
                 I = lvwSMSPN.SelectedItems(0).Index
                 myDataSet.Tables(0).Rows(I).Item(0) = txtPhoneNo.Text
@@ -215,6 +219,10 @@ Public Class frmDataPN
             Case MsgBoxResult.No
                 Exit Sub
         End Select
+        Exit Sub
+
+EH:
+        MsgBox("Error in changing data: " & Err.Description)
 
     End Sub
 

@@ -156,7 +156,7 @@ Public Class frmDataRS
         Select Case varAdd
             Case MsgBoxResult.Yes
 
-                On Error Resume Next
+                On Error GoTo EH
 
                 lvwLoopCounter = lvwSMSRS.SelectedItems(0).Index
 
@@ -178,6 +178,10 @@ Public Class frmDataRS
                 Exit Sub
 
         End Select
+        Exit Sub
+
+EH:
+        MsgBox("Error in deleting data: " & Err.Description)
 
     End Sub
 
@@ -192,7 +196,7 @@ Public Class frmDataRS
         Select Case varAdd
             Case MsgBoxResult.Yes
 
-                On Error Resume Next
+                On Error GoTo EH
 
                 lvwLoopCounter = lvwSMSRS.SelectedItems(0).Index
 
@@ -217,6 +221,10 @@ Public Class frmDataRS
                 Exit Sub
 
         End Select
+        Exit Sub
+
+EH:
+        MsgBox("Error in changing data: " & Err.Description)
 
     End Sub
 
