@@ -255,4 +255,10 @@ EH:
         Me.Close()
 
     End Sub
+
+    Private Sub frmDataRS_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+
+        sqlConn.Close()
+
+    End Sub
 End Class

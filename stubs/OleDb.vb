@@ -24,6 +24,10 @@ Namespace Global.System.Data.OleDb
             If Not IO.File.Exists(File) Then Throw New IO.FileNotFoundException("Could not find file '" & File & "'.", File)
             Inner.Open()
         End Sub
+
+        Public Sub Close()
+            Inner.Close()
+        End Sub
     End Class
 
     Public Class OleDbParameterCollection
