@@ -188,7 +188,7 @@ EH:
         Exit Sub
 
 EH:
-        MsgBox("Error #" & SMSMemory.GetLastError() & " in querying memory status.", MsgBoxStyle.OKOnly, )
+        MsgBox("Error #" & SMSSettings.GetLastError() & " in querying SMS settings.", MsgBoxStyle.OKOnly, )
 
     End Sub
 
@@ -228,11 +228,13 @@ EH:
         Exit Sub
 
 EH:
+        imgSMS.Visible = False
         lError = SMSSend.GetLastError()
         Select Case lError
-            ' Only a not-connected error is reported; other send errors end without a message.
             Case NmpAdapterError.NAE_NOT_CONNECTED
                 MsgBox("Error : Phone not connected.")
+            Case Else
+                MsgBox("Error #" & lError & " in sending SMS.", MsgBoxStyle.OKOnly, )
         End Select
 
     End Sub
@@ -253,9 +255,9 @@ EH:
         Me.txtOtherEndAddress.Text = pSMS.OtherEndAddress
         Me.txtTekst.Text = strSMSSendData
 
-        ' Location 0 and the slot index from the event remove the received message before the
+        ' The memory location and slot index from the event remove the received message before the
         ' reply goes out.
-        Me.DeleteMessage(0, index)
+        Me.DeleteMessage(SMSMemory, index)
 
         SendSMS()
 

@@ -73,6 +73,7 @@ Namespace Global.SMS3ASuiteLib
     Public Interface ISMSSettings
         Sub GetSMSParametersSet(ByVal ParameterSetIndex As Integer, ByRef UsedParameters As String, ByRef FirstOctet As Byte, _
                                 ByRef ValidityPeriod As Byte, ByRef ProtocolID As Byte, ByRef ServiceCenterAddress As String)
+        Function GetLastError() As NmpAdapterError
     End Interface
 
     Public Class SMS_SuiteAdapterClass
@@ -124,7 +125,7 @@ Namespace Global.SMS3ASuiteLib
                 pSMS.SCAddress & vbTab & pSMS.OtherEndAddress & vbTab & pSMS.UserDataText & Environment.NewLine)
         End Sub
 
-        Public Function GetLastError() As NmpAdapterError Implements SMS_SuiteAdapter.GetLastError, ISMSMemory.GetLastError
+        Public Function GetLastError() As NmpAdapterError Implements SMS_SuiteAdapter.GetLastError, ISMSMemory.GetLastError, ISMSSettings.GetLastError
             Return Phone.LastError
         End Function
 

@@ -31,7 +31,7 @@ Public Class JobTests
             Dim main = program.Started()
             Directory.Delete(Path.Combine(program.Folder, "Phone"), True)
             Click(main, "btnRefresh")
-            Assert.Equal({"Communication error.", "Error #2 in getting phone status.", "Error #2 in querying memory status.", "Error #2 in querying memory status."}, _
+            Assert.Equal({"Communication error.", "Error #2 in getting phone status.", "Error #2 in querying memory status.", "Error #2 in querying SMS settings."}, _
                 Enumerable.Range(0, 4).Select(Function(i) program.Answer("OK")).ToArray())
             WaitFor(Function() Read(main, "lblDevStatus") = "" AndAlso Read(main, "lblSCAddress") = "")
         End Using
