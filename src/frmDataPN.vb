@@ -6,7 +6,7 @@ Public Class frmDataPN
     Inherits System.Windows.Forms.Form
 
     Private myDataSet As New DataSet
-    Private adapterSMSRS As New OleDb.OleDbDataAdapter
+    Private adapterTelNo As New OleDb.OleDbDataAdapter
     Private strAppPath As String = System.IO.Directory.GetCurrentDirectory()
     ''' <summary>
     ''' The database path comes from the current working directory, not the program's folder, so
@@ -30,20 +30,20 @@ Public Class frmDataPN
     ''' <summary>
     ''' The connection is opened here and kept open for every later Fill and Update on this form.
     ''' </summary>
-    Private Sub frmDataRS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDataPN_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         sqlConn.Open()
 
         Dim sqlCommand As OleDb.OleDbCommand
 
-        adapterSMSRS = New OleDb.OleDbDataAdapter
+        adapterTelNo = New OleDb.OleDbDataAdapter
         ' Fill names its first table "Table". This mapping renames it, but the rest of the form
         ' only uses Tables(0).
-        adapterSMSRS.TableMappings.Add("Table", "Phone Numbers")
+        adapterTelNo.TableMappings.Add("Table", "Phone Numbers")
         sqlCommand = New OleDb.OleDbCommand("SELECT TelNo,Authorized FROM tblSMSTelNo", sqlConn)
         sqlCommand.CommandType = System.Data.CommandType.Text
-        adapterSMSRS.SelectCommand = sqlCommand
-        adapterSMSRS.Fill(myDataSet)
+        adapterTelNo.SelectCommand = sqlCommand
+        adapterTelNo.Fill(myDataSet)
 
         PopulatelvwSMSPN()
 
@@ -98,7 +98,7 @@ Public Class frmDataPN
         ' would duplicate the list.
         myDataSet.Clear()
 
-        adapterSMSRS.Fill(myDataSet)
+        adapterTelNo.Fill(myDataSet)
         PopulatelvwSMSPN()
     End Sub
 
@@ -142,8 +142,8 @@ Public Class frmDataPN
                 cmdInsert.Parameters.AddWithValue("TelNo", txtPhoneNo.Text)
                 cmdInsert.Parameters.AddWithValue("Authorized", chkAuthorized.Checked)
                 cmdInsert.CommandType = CommandType.Text
-                adapterSMSRS.InsertCommand = cmdInsert
-                adapterSMSRS.Update(myDataSet)
+                adapterTelNo.InsertCommand = cmdInsert
+                adapterTelNo.Update(myDataSet)
             Case MsgBoxResult.No
                 Exit Sub
         End Select
@@ -172,8 +172,8 @@ Public Class frmDataPN
                 cmdDelete.Parameters.AddWithValue("TelNo", txtPhoneNo.Text)
                 cmdDelete.Parameters.AddWithValue("Authorized", chkAuthorized.Checked)
                 cmdDelete.CommandType = CommandType.Text
-                adapterSMSRS.DeleteCommand = cmdDelete
-                adapterSMSRS.Update(myDataSet)
+                adapterTelNo.DeleteCommand = cmdDelete
+                adapterTelNo.Update(myDataSet)
             Case MsgBoxResult.No
                 Exit Sub
         End Select
@@ -213,8 +213,8 @@ EH:
                 cmdUpdate.Parameters.AddWithValue("Authorized", chkAuthorized.Checked)
                 cmdUpdate.Parameters.AddWithValue("OldTelNo", myDataSet.Tables(0).Rows(I).Item(0, DataRowVersion.Original))
                 cmdUpdate.CommandType = CommandType.Text
-                adapterSMSRS.UpdateCommand = cmdUpdate
-                adapterSMSRS.Update(myDataSet)
+                adapterTelNo.UpdateCommand = cmdUpdate
+                adapterTelNo.Update(myDataSet)
 
             Case MsgBoxResult.No
                 Exit Sub
