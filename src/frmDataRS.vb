@@ -69,17 +69,17 @@ Public Class frmDataRS
 
     Private Sub lvwSMSRS_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwSMSRS.SelectedIndexChanged
 
-        Dim lvwLoopCounter As Integer
+        Dim intIndex As Integer
 
         ' This event also fires when the selection is cleared, and SelectedItems(0) then throws.
         ' Errors are ignored so that case does not stop the form.
         On Error Resume Next
 
-        lvwLoopCounter = lvwSMSRS.SelectedItems(0).Index
+        intIndex = lvwSMSRS.SelectedItems(0).Index
 
         ' Indexes 2 and 3 match the column layout built in PopulateLvwSMSRS.
-        txtRecieve.Text = lvwSMSRS.Items(lvwLoopCounter).SubItems(2).Text
-        txtSend.Text = lvwSMSRS.Items(lvwLoopCounter).SubItems(3).Text
+        txtRecieve.Text = lvwSMSRS.Items(intIndex).SubItems(2).Text
+        txtSend.Text = lvwSMSRS.Items(intIndex).SubItems(3).Text
     End Sub
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
@@ -102,7 +102,7 @@ Public Class frmDataRS
 
     Private Sub AddData()
 
-        Dim varAdd As MsgBoxResult
+        Dim Response As MsgBoxResult
         Dim SqlComm As OleDb.OleDbCommand
         Dim intCount As Integer
         Dim drowAdd As DataRow
@@ -111,8 +111,8 @@ Public Class frmDataRS
         Dim lvwItem As ListViewItem
 
         ' 36 is YesNo (4) plus Question (32).
-        varAdd = MsgBox("Are You sure You want to ADD:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 36, "SMS Add")
-        If varAdd <> MsgBoxResult.Yes Then : Exit Sub : End If
+        Response = MsgBox("Are You sure You want to ADD:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 36, "SMS Add")
+        If Response <> MsgBoxResult.Yes Then : Exit Sub : End If
 
         drowAdd = myDataSet.Tables(0).NewRow()
 
@@ -146,24 +146,24 @@ Public Class frmDataRS
 
     Private Sub DeleteData()
 
-        Dim varAdd As MsgBoxResult
+        Dim Response As MsgBoxResult
         Dim SqlComm As OleDb.OleDbCommand
-        Dim lvwLoopCounter As Integer
+        Dim intIndex As Integer
 
         ' 20 is YesNo (4) plus Critical (16).
-        varAdd = MsgBox("Are You sure You want to DELETE:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 20, "SMS Add")
+        Response = MsgBox("Are You sure You want to DELETE:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 20, "SMS Add")
 
-        Select Case varAdd
+        Select Case Response
             Case MsgBoxResult.Yes
 
                 On Error GoTo EH
 
-                lvwLoopCounter = lvwSMSRS.SelectedItems(0).Index
+                intIndex = lvwSMSRS.SelectedItems(0).Index
 
                 ' The list index equals the DataSet row index only because the list is filled in
                 ' row order.
-                myDataSet.Tables(0).Rows(lvwLoopCounter).Delete()
-                lvwSMSRS.Items(lvwLoopCounter).SubItems.Clear()
+                myDataSet.Tables(0).Rows(intIndex).Delete()
+                lvwSMSRS.Items(intIndex).SubItems.Clear()
 
                 ' Every stored row with both values is removed, so duplicate pairs all go at once.
                 SqlComm = New OleDb.OleDbCommand("DELETE FROM tblSMSRS  WHERE SMSRecieve = ?" & " AND SMSSend = ?", sqlConn)
@@ -187,24 +187,24 @@ EH:
 
     Private Sub ChangeData()
 
-        Dim varAdd As MsgBoxResult
+        Dim Response As MsgBoxResult
         Dim SqlComm As OleDb.OleDbCommand
-        Dim lvwLoopCounter As Integer
+        Dim intIndex As Integer
 
-        varAdd = MsgBox("Are You sure You want to CHANGE:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 36, "SMS Add")
+        Response = MsgBox("Are You sure You want to CHANGE:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 36, "SMS Add")
 
-        Select Case varAdd
+        Select Case Response
             Case MsgBoxResult.Yes
 
                 On Error GoTo EH
 
-                lvwLoopCounter = lvwSMSRS.SelectedItems(0).Index
+                intIndex = lvwSMSRS.SelectedItems(0).Index
 
-                myDataSet.Tables(0).Rows(lvwLoopCounter).Item(0) = txtRecieve.Text
-                myDataSet.Tables(0).Rows(lvwLoopCounter).Item(1) = txtSend.Text
+                myDataSet.Tables(0).Rows(intIndex).Item(0) = txtRecieve.Text
+                myDataSet.Tables(0).Rows(intIndex).Item(1) = txtSend.Text
 
-                lvwSMSRS.Items(lvwLoopCounter).SubItems(2).Text = txtRecieve.Text
-                lvwSMSRS.Items(lvwLoopCounter).SubItems(3).Text = txtSend.Text
+                lvwSMSRS.Items(intIndex).SubItems(2).Text = txtRecieve.Text
+                lvwSMSRS.Items(intIndex).SubItems(3).Text = txtSend.Text
 
                 ' Rows are matched on the SMSRecieve that the selected row was loaded with, so every
                 ' row with that text gets the new pair.
@@ -212,7 +212,7 @@ EH:
                 ' The SET values come first and the WHERE value last, matching the ? order.
                 SqlComm.Parameters.AddWithValue("?", txtRecieve.Text)
                 SqlComm.Parameters.AddWithValue("?", txtSend.Text)
-                SqlComm.Parameters.AddWithValue("?", myDataSet.Tables(0).Rows(lvwLoopCounter).Item(0, DataRowVersion.Original))
+                SqlComm.Parameters.AddWithValue("?", myDataSet.Tables(0).Rows(intIndex).Item(0, DataRowVersion.Original))
                 SqlComm.CommandType = CommandType.Text
                 adapterSMSRS.UpdateCommand = SqlComm
                 adapterSMSRS.Update(myDataSet)
