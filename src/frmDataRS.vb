@@ -110,9 +110,8 @@ Public Class frmDataRS
         Dim lvwSubItem41, lvwSubItem42, lvwSubItem43 As ListViewItem.ListViewSubItem
         Dim lvwItem As ListViewItem
 
-        ' 36 is YesNo (4) plus Question (32).
-        Response = MsgBox("Are You sure You want to ADD:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 36, "SMS Add")
-        If Response <> MsgBoxResult.Yes Then : Exit Sub : End If
+        Response = MsgBox("Are You sure You want to ADD:" & ControlChars.Cr & "RECIEVE:" & txtRecieve.Text & ControlChars.Cr & "SEND:" & txtSend.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "SMS Add")
+        If Response <> MsgBoxResult.Yes Then Exit Sub
 
         drowAdd = myDataSet.Tables(0).NewRow()
 
@@ -150,8 +149,7 @@ Public Class frmDataRS
         Dim SqlComm As OleDb.OleDbCommand
         Dim intIndex As Integer
 
-        ' 20 is YesNo (4) plus Critical (16).
-        Response = MsgBox("Are You sure You want to DELETE:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 20, "SMS Add")
+        Response = MsgBox("Are You sure You want to DELETE:" & ControlChars.Cr & "RECIEVE:" & txtRecieve.Text & ControlChars.Cr & "SEND:" & txtSend.Text & "?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "SMS Add")
 
         Select Case Response
             Case MsgBoxResult.Yes
@@ -191,7 +189,7 @@ EH:
         Dim SqlComm As OleDb.OleDbCommand
         Dim intIndex As Integer
 
-        Response = MsgBox("Are You sure You want to CHANGE:" & Chr(13) & "RECIEVE:" & txtRecieve.Text & Chr(13) & "SEND:" & txtSend.Text & "?", 36, "SMS Add")
+        Response = MsgBox("Are You sure You want to CHANGE:" & ControlChars.Cr & "RECIEVE:" & txtRecieve.Text & ControlChars.Cr & "SEND:" & txtSend.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "SMS Add")
 
         Select Case Response
             Case MsgBoxResult.Yes
