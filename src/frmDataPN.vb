@@ -52,18 +52,14 @@ Public Class frmDataPN
     Private Sub PopulatelvwSMSPN()
         Dim I As Integer
         Dim lvwItem As ListViewItem
-        Dim lvwSub As ListViewItem.ListViewSubItem
 
         For I = 0 To myDataSet.Tables(0).Rows.Count - 1
             lvwItem = lvwSMSPN.Items.Add("")
             ' The first column is left blank. Sub-item 1 is a 1-based ordinal, sub-item 2 is TelNo
             ' and sub-item 3 is Authorized.
-            lvwSub = lvwItem.SubItems.Add(CType((I + 1), String))
-            lvwSub = Nothing
-            lvwSub = lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(I).Item(0).ToString)
-            lvwSub = Nothing
-            lvwSub = lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(I).Item(1).ToString)
-            lvwSub = Nothing
+            lvwItem.SubItems.Add(CType((I + 1), String))
+            lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(I).Item(0).ToString)
+            lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(I).Item(1).ToString)
             lvwItem = Nothing
         Next I
 
@@ -113,7 +109,6 @@ Public Class frmDataPN
 
         Dim dataRow As DataRow
         Dim lvwItem As ListViewItem
-        Dim lvwSub As ListViewItem.ListViewSubItem
 
 
         Select Case Response
@@ -127,12 +122,9 @@ Public Class frmDataPN
                 I = myDataSet.Tables(0).Rows.Count
 
                 lvwItem = lvwSMSPN.Items.Add("")
-                lvwSub = lvwItem.SubItems.Add(I)
-                lvwSub = Nothing
-                lvwSub = lvwItem.SubItems.Add(txtPhoneNo.Text)
-                lvwSub = Nothing
-                lvwSub = lvwItem.SubItems.Add(chkAuthorized.Checked)
-                lvwSub = Nothing
+                lvwItem.SubItems.Add(I)
+                lvwItem.SubItems.Add(txtPhoneNo.Text)
+                lvwItem.SubItems.Add(chkAuthorized.Checked)
                 lvwItem = Nothing
 
                 ' OLE DB parameters are positional. Values fill the ? marks in the order they are

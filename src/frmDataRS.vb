@@ -45,7 +45,6 @@ Public Class frmDataRS
     End Sub
     Private Sub PopulateLvwSMSRS()
 
-        Dim lvwSubItem31, lvwSubItem32, lvwSubItem33 As ListViewItem.ListViewSubItem
         Dim lvwItem As ListViewItem
 
         ' The row number shown is 1-based, so row 0 shows "1".
@@ -55,12 +54,9 @@ Public Class frmDataRS
             ' number, SubItems(2) the receive text and SubItems(3) the send text.
             lvwItem = lvwSMSRS.Items.Add("")
 
-            lvwSubItem31 = lvwItem.SubItems.Add(CStr((intCount + 1)))
-            lvwSubItem31 = Nothing
-            lvwSubItem32 = lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(intCount).Item(0).ToString)
-            lvwSubItem32 = Nothing
-            lvwSubItem33 = lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(intCount).Item(1).ToString)
-            lvwSubItem33 = Nothing
+            lvwItem.SubItems.Add(CStr((intCount + 1)))
+            lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(intCount).Item(0).ToString)
+            lvwItem.SubItems.Add(myDataSet.Tables(0).Rows(intCount).Item(1).ToString)
             lvwItem = Nothing
 
         Next
@@ -107,7 +103,6 @@ Public Class frmDataRS
         Dim intCount As Integer
         Dim drowAdd As DataRow
 
-        Dim lvwSubItem41, lvwSubItem42, lvwSubItem43 As ListViewItem.ListViewSubItem
         Dim lvwItem As ListViewItem
 
         Response = MsgBox("Are You sure You want to ADD:" & ControlChars.Cr & "RECIEVE:" & txtRecieve.Text & ControlChars.Cr & "SEND:" & txtSend.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "SMS Add")
@@ -124,12 +119,9 @@ Public Class frmDataRS
         intCount = myDataSet.Tables(0).Rows.Count
 
         lvwItem = lvwSMSRS.Items.Add("")
-        lvwSubItem41 = lvwItem.SubItems.Add(CStr(intCount))
-        lvwSubItem41 = Nothing
-        lvwSubItem42 = lvwItem.SubItems.Add(txtRecieve.Text)
-        lvwSubItem42 = Nothing
-        lvwSubItem43 = lvwItem.SubItems.Add(txtSend.Text)
-        lvwSubItem43 = Nothing
+        lvwItem.SubItems.Add(CStr(intCount))
+        lvwItem.SubItems.Add(txtRecieve.Text)
+        lvwItem.SubItems.Add(txtSend.Text)
         lvwItem = Nothing
 
         ' OLE DB parameters are positional, so they must be added in the same order as the ?
