@@ -74,36 +74,34 @@ Public Class frmSMSReciever
         Dim DeviceStatus As DevNotifyOpt
         Dim lError As NmpAdapterError
 
-        With CType(InfoAdapter, IPhoneStatus)
-            On Error GoTo EH
-            nTryCount = 0
+        On Error GoTo EH
+        nTryCount = 0
 StartInfo:
-            With InfoAdapter
-                .get_DeviceStatus(DeviceStatus)
-                Select Case DeviceStatus
-                    Case DevNotifyOpt.DNO_ATTACHED
-                        lblDevStatus.Text = "Attached"
-                    Case DevNotifyOpt.DNO_REMOVED
-                        lblDevStatus.Text = "Removed"
-                    Case DevNotifyOpt.DNO_UNKNOWN
-                        lblDevStatus.Text = "Unknown"
-                End Select
-            End With
-            Exit Sub
-EH:
-            ' Do not flood user with error messages when phone is not connected
-            lError = InfoAdapter.GetLastError()
-            Select Case lError
-                Case NmpAdapterError.NAE_CONNECTION_STATUS
-                    nTryCount = nTryCount + 1
-                    ' On a connection-status error, jumps back to StartInfo while nTryCount is
-                    ' five or below. Any other error is shown at once.
-                    If nTryCount <= 5 Then Resume StartInfo
-                    MsgBox("Communication error.", MsgBoxStyle.OKOnly, )
-                Case Else
-                    MsgBox("Error #" & lError & " in getting phone status.", MsgBoxStyle.OKOnly, )
+        With InfoAdapter
+            .get_DeviceStatus(DeviceStatus)
+            Select Case DeviceStatus
+                Case DevNotifyOpt.DNO_ATTACHED
+                    lblDevStatus.Text = "Attached"
+                Case DevNotifyOpt.DNO_REMOVED
+                    lblDevStatus.Text = "Removed"
+                Case DevNotifyOpt.DNO_UNKNOWN
+                    lblDevStatus.Text = "Unknown"
             End Select
         End With
+        Exit Sub
+EH:
+        ' Do not flood user with error messages when phone is not connected
+        lError = InfoAdapter.GetLastError()
+        Select Case lError
+            Case NmpAdapterError.NAE_CONNECTION_STATUS
+                nTryCount = nTryCount + 1
+                ' On a connection-status error, jumps back to StartInfo while nTryCount is
+                ' five or below. Any other error is shown at once.
+                If nTryCount <= 5 Then Resume StartInfo
+                MsgBox("Communication error.", MsgBoxStyle.OKOnly, )
+            Case Else
+                MsgBox("Error #" & lError & " in getting phone status.", MsgBoxStyle.OKOnly, )
+        End Select
 
     End Sub
 
@@ -115,12 +113,12 @@ EH:
         Status = CType(InfoAdapter, IPhoneStatus)
         With Status
             ' Levels are scaled by 25, so a level of 3 shows "75%".
-            lblRFLevel.Text = (CType(Str(.RFLevel), Short) * 25) & "%"
+            lblRFLevel.Text = (.RFLevel * 25) & "%"
 
             If .BatteryCharging = True Then
                 lblBatteryLevel.Text = "Charging"
             Else
-                lblBatteryLevel.Text = (CType(.BatteryLevel, Short) * 25) & "%"
+                lblBatteryLevel.Text = (.BatteryLevel * 25) & "%"
             End If
         End With
         Exit Sub
@@ -308,7 +306,7 @@ EH:
             ' The failure text is returned as the reply, so an unknown sender is answered rather
             ' than ignored.
             SMSSendData = "Authorization FAILURE!!!"
-        ElseIf CBool(dsTelNo.Tables(0).Rows(0).Item(1).ToString) = False Then
+        ElseIf CBool(dsTelNo.Tables(0).Rows(0).Item(1)) = False Then
             SMSSendData = "Authorization FAILURE!!!"
         Else
             ' Reached only for an authorized number. Only the first matching row is used, and
